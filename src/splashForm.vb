@@ -1,0 +1,3 @@
+Public Class splashForm
+
+End Class
