@@ -126,7 +126,7 @@ Public Class mainForm
     Private Sub tvFiles_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvFiles.AfterCheck
 
         ' Setting Checked from code raises AfterCheck with Action Unknown (the marking during a
-        ' scan, and the line at the end of this block), so only user clicks reach the registry.
+        ' scan), so only user clicks reach the registry.
         If e.Action <> TreeViewAction.Unknown Then
             If e.Node.Checked Then
 
@@ -167,8 +167,6 @@ Public Class mainForm
 
 
             End If
-
-            e.Node.Checked = Not e.Node.Checked
 
         End If
 
