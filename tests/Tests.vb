@@ -31,6 +31,8 @@ Module Tests
         Run("untick removes every entry of that name", AddressOf Untick)
         Run("Softreset, Cancel", Sub() Expect(Softreset("Cancel"), "3 "))
         Run("Softreset, OK", Sub() Expect(Softreset("OK"), "0 coredll stand-in: the device resets"))
+        Environment.CurrentDirectory = Path.GetTempPath()
+        Directory.Delete(device, True)
         Console.WriteLine(passed & " passed, " & failed & " failed")
         Return If(failed = 0, 0, 1)
     End Function
@@ -62,8 +64,7 @@ Module Tests
     End Sub
 
     Sub ScanStorageCard()
-        ' Mono marks no folder as a card, so the tree stays as the last scan left it.
-        form.miScanEntireDevice.PerformClick()
+        ' Mono marks no folder as a card, so the tree stays as the entire device's scan left it.
         form.miScanStorageCard.PerformClick()
         Expect(Listed(), "calc.exe card.exe igo8.exe solitaire.exe")
     End Sub
