@@ -41,11 +41,11 @@ Public Class mainForm
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The spaces only reserve room, because VBByRefStr passes this string as an in/out buffer.
-        ' The returned path must fit in this length.
+        ' The returned path must fit in this length, and ends at its NUL.
         Dim folder As String = "                                                                 "
         SHGetSpecialFolderPath(0, folder, ceFolders.PROGAMFILES, False)
 
-        ReadDirectoryRecursive(folder.ToString)
+        ReadDirectoryRecursive(folder.Split(Chr(0))(0))
 
         ' Keeps the splash up five more seconds while blocking the UI thread.
         System.Threading.Thread.Sleep(5000)
@@ -187,7 +187,7 @@ Public Class mainForm
     Private Sub miScanPrograms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miScanPrograms.Click
         Dim folder As String = "                                                                    "
         SHGetSpecialFolderPath(0, folder, ceFolders.PROGAMFILES, False)
-        ReadDirectoryRecursive(folder.ToString)
+        ReadDirectoryRecursive(folder.Split(Chr(0))(0))
     End Sub
 
     Private Sub miScanStorageCard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miScanStorageCard.Click
@@ -211,6 +211,6 @@ Public Class mainForm
     Private Sub miScanWindows_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miScanWindows.Click
         Dim folder As String = "                                                                    "
         SHGetSpecialFolderPath(0, folder, ceFolders.WINDOWS, False)
-        ReadDirectoryRecursive(folder.ToString)
+        ReadDirectoryRecursive(folder.Split(Chr(0))(0))
     End Sub
 End Class

@@ -8,9 +8,9 @@
 
 #define IOCTL_HAL_REBOOT 0x101003C
 
-/* Writes the folder for a CSIDL number into the caller's buffer. Mono hands the buffer over
-   as the string's whole length and copies all of it back, so the rest is filled with '/',
-   which the path ignores. */
+/* Writes the folder for a CSIDL number into the caller's buffer, ended by a NUL, as the device
+   does; the rest of the buffer stays as it was. Mono hands the buffer over as the string's whole
+   length and copies all of it back. */
 int SHGetSpecialFolderPath(int hwndOwner, char *lpszPath, int nFolder, int fCreate)
 {
     const char *folder;
@@ -23,10 +23,9 @@ int SHGetSpecialFolderPath(int hwndOwner, char *lpszPath, int nFolder, int fCrea
     else
         return 0;
     used = strlen(folder);
-    if (used > length)
+    if (used >= length)
         return 0;
-    memcpy(lpszPath, folder, used);
-    memset(lpszPath + used, '/', length - used);
+    memcpy(lpszPath, folder, used + 1);
     return 1;
 }
 
