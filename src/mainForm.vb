@@ -72,7 +72,9 @@ Public Class mainForm
             Dim newKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\\HTC\\TouchGL\\VirtualDesktop\\WhiteList\\" & key)
             Dim tempProcName As String = CStr(newKey.GetValue("ProcName", "n/a"))
             If tempProcName <> "n/a" Then procName &= tempProcName & "|"
+            newKey.Close()
         Next
+        subKey.Close()
 
         Me.ProcessNameList = procName.Split(CType("|", Char))
 
@@ -138,6 +140,7 @@ Public Class mainForm
                 Dim subKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\\HTC\\TouchGL\\VirtualDesktop\\WhiteList\\" & uid.ToString())
 
                 subKey.SetValue("ProcName", e.Node.Text)
+                subKey.Close()
 
             Else
 
@@ -161,9 +164,12 @@ Public Class mainForm
                             subKey.DeleteSubKey(key)
                         Catch TryEx As Exception
                         End Try
+                    Else
+                        newSubKey.Close()
                     End If
 
                 Next
+                subKey.Close()
 
 
             End If
