@@ -199,6 +199,7 @@ Public Class mainForm
     Private Sub miScanStorageCard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miScanStorageCard.Click
         Dim dirName As String
         Dim directories As String() = Directory.GetDirectories("\")
+        Dim cardFound As Boolean = False
 
         For Each dirName In directories
 
@@ -207,8 +208,9 @@ Public Class mainForm
             ' Only top-level folders with the Temporary attribute are scanned, which is how
             ' Windows CE marks storage cards.
             If (TheDirectory.Attributes And FileAttributes.Temporary) <> 0 Then
-                'read directory
-                ReadDirectoryRecursive(dirName.ToString)
+                'read directory; a further card adds its files to the tree that the first one began
+                If cardFound Then getExeFiles(dirName) Else ReadDirectoryRecursive(dirName.ToString)
+                cardFound = True
             End If
 
         Next
