@@ -29,7 +29,7 @@ Public Class mainForm
         FONTS = 20
         FAVORITES = 22
         WINDOWS = 36
-        PROGAMFILES = 38
+        PROGRAM_FILES = 38
     End Enum
 
     'I don't think they have Kernel.dll on windows ce, so use coredll instead
@@ -38,12 +38,12 @@ Public Class mainForm
 
     Private Declare Function SHGetSpecialFolderPath Lib "coredll.dll" Alias "SHGetSpecialFolderPath" (ByVal hwndOwner As Integer, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpszPath As String, ByVal nFolder As ceFolders, ByVal fCreate As Boolean) As Boolean
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub mainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The spaces only reserve room, because VBByRefStr passes this string as an in/out buffer.
         ' The returned path must fit in this length, and ends at its NUL.
         Dim folder As String = "                                                                 "
-        SHGetSpecialFolderPath(0, folder, ceFolders.PROGAMFILES, False)
+        SHGetSpecialFolderPath(0, folder, ceFolders.PROGRAM_FILES, False)
 
         ReadDirectoryRecursive(folder.Split(Chr(0))(0))
 
@@ -192,7 +192,7 @@ Public Class mainForm
 
     Private Sub miScanPrograms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miScanPrograms.Click
         Dim folder As String = "                                                                    "
-        SHGetSpecialFolderPath(0, folder, ceFolders.PROGAMFILES, False)
+        SHGetSpecialFolderPath(0, folder, ceFolders.PROGRAM_FILES, False)
         ReadDirectoryRecursive(folder.Split(Chr(0))(0))
     End Sub
 
