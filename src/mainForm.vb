@@ -91,17 +91,17 @@ Public Class mainForm
 
     Private Sub getExeFiles(ByVal folderPath As String)
 
-        Dim imageFiles As String
+        Dim subFolder As String
         ' Subfolders are walked before this folder's own files. An unreadable folder throws out of
         ' the whole scan.
-        Dim dirFiles() As String = Directory.GetDirectories(folderPath)
-        For Each imageFiles In dirFiles
-            getExeFiles(imageFiles)
+        Dim subFolders() As String = Directory.GetDirectories(folderPath)
+        For Each subFolder In subFolders
+            getExeFiles(subFolder)
         Next
         Dim imageFile As String
-        Dim imageFilesEnumerate As String() = Directory.GetFiles(folderPath, "*.exe")
+        Dim imageFiles As String() = Directory.GetFiles(folderPath, "*.exe")
 
-        For Each imageFile In imageFilesEnumerate
+        For Each imageFile In imageFiles
             ' Nodes are flat and named by file name only, so the same name in two folders gives
             ' two nodes.
             Dim NewTN As TreeNode = Me.tvFiles.Nodes.Add(Path.GetFileName(imageFile))
