@@ -66,10 +66,10 @@ Public Class mainForm
 
 
         'Read process names from white list (allow them to run in the background)
-        Dim subKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\\HTC\\TouchGL\\VirtualDesktop\\WhiteList")
+        Dim subKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\HTC\TouchGL\VirtualDesktop\WhiteList")
         keyNames = subKey.GetSubKeyNames
         For Each key As String In keyNames
-            Dim newKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\\HTC\\TouchGL\\VirtualDesktop\\WhiteList\\" & key)
+            Dim newKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\HTC\TouchGL\VirtualDesktop\WhiteList\" & key)
             Dim tempProcName As String = CStr(newKey.GetValue("ProcName", "n/a"))
             If tempProcName <> "n/a" Then procName &= tempProcName & "|"
             newKey.Close()
@@ -137,7 +137,7 @@ Public Class mainForm
                 Dim uid As System.Guid = System.Guid.NewGuid()
                 ' Each ticked entry gets its own key named by a fresh GUID; readers match on the
                 ' ProcName value, never on the key name.
-                Dim subKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\\HTC\\TouchGL\\VirtualDesktop\\WhiteList\\" & uid.ToString())
+                Dim subKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\HTC\TouchGL\VirtualDesktop\WhiteList\" & uid.ToString())
 
                 subKey.SetValue("ProcName", e.Node.Text)
                 subKey.Close()
@@ -145,12 +145,12 @@ Public Class mainForm
             Else
 
                 'remove item from process list
-                Dim subKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\\HTC\\TouchGL\\VirtualDesktop\\WhiteList")
+                Dim subKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\HTC\TouchGL\VirtualDesktop\WhiteList")
                 Dim keyNames As String()
                 keyNames = subKey.GetSubKeyNames
 
                 For Each key As String In keyNames
-                    Dim newSubKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\\HTC\\TouchGL\\VirtualDesktop\\WhiteList\\" & key)
+                    Dim newSubKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\HTC\TouchGL\VirtualDesktop\WhiteList\" & key)
                     ' Every entry with this name is removed, not just the first. If deleting the
                     ' key fails, it is left without ProcName, and readers skip it because the
                     ' default "n/a" comes back.

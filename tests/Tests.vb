@@ -2,7 +2,7 @@
 ' too, and prints "N passed, N failed". Softreset runs in a child process, as the reset ends it.
 Module Tests
 
-    Const WhiteListPath As String = "SOFTWARE\\HTC\\TouchGL\\VirtualDesktop\\WhiteList"
+    Const WhiteListPath As String = "SOFTWARE\HTC\TouchGL\VirtualDesktop\WhiteList"
     Dim form As Zooomer.mainForm
     Dim passed, failed As Integer
 
@@ -131,14 +131,14 @@ Module Tests
     End Function
 
     Sub Store(ByVal name As String)
-        Dim entry As RegistryKey = Registry.LocalMachine.CreateSubKey(WhiteListPath & "\\" & Guid.NewGuid().ToString())
+        Dim entry As RegistryKey = Registry.LocalMachine.CreateSubKey(WhiteListPath & "\" & Guid.NewGuid().ToString())
         entry.SetValue("ProcName", name)
         ' A key left open with a value is saved when it is finalized, after the untick deleted it.
         entry.Close()
     End Sub
 
     Function Stored(ByVal name As String) As Integer
-        Return Registry.LocalMachine.CreateSubKey(WhiteListPath).GetSubKeyNames().Count(Function(key) Registry.LocalMachine.CreateSubKey(WhiteListPath & "\\" & key).GetValue("ProcName") = name)
+        Return Registry.LocalMachine.CreateSubKey(WhiteListPath).GetSubKeyNames().Count(Function(key) Registry.LocalMachine.CreateSubKey(WhiteListPath & "\" & key).GetValue("ProcName") = name)
     End Function
 
     Sub Expect(ByVal actual As Object, ByVal expected As Object)
