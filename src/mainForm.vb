@@ -62,7 +62,6 @@ Public Class mainForm
 
         Dim keyNames As String() 'Buffer to hold key names.
         Dim procName As String = "" 'We need to cut the last "|" char, so we use this var to check the length
-        Dim importKey As String = "" 'Key to import from registry
 
 
         'Read process names from white list (allow them to run in the background)
@@ -76,7 +75,7 @@ Public Class mainForm
         Next
         subKey.Close()
 
-        Me.ProcessNameList = procName.Split(CType("|", Char))
+        Me.ProcessNameList = procName.Split("|"c)
 
         'Add files to treeview
         tvFiles.BeginUpdate()
@@ -107,11 +106,10 @@ Public Class mainForm
             Dim NewTN As TreeNode = Me.tvFiles.Nodes.Add(Path.GetFileName(imageFile))
 
             'check box if already added
-            Dim Length As Integer = ProcessNameList.GetLength(0)
             ' The list always has a trailing empty element: "a.exe|b.exe|" splits to {"a.exe",
             ' "b.exe", ""}, and an empty white list gives {""}. So a length above 1 means at least
             ' one name is stored.
-            If Length > 1 And Array.IndexOf(ProcessNameList, NewTN.Text) > -1 Then
+            If ProcessNameList.Length > 1 And Array.IndexOf(ProcessNameList, NewTN.Text) > -1 Then
                 NewTN.Checked = True
 
             End If
@@ -180,14 +178,12 @@ Public Class mainForm
 
     Private Sub miDoSoftreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDoSoftreset.Click
         If (MessageBox.Show("This action resets your device! Unsaved data will be lost.", "Soft Reset", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.OK) Then
-            Dim out As Integer = 0
-            KernelIoControl(IOCTL_HAL_REBOOT, IntPtr.Zero, 0, IntPtr.Zero, 0, out)
+            KernelIoControl(IOCTL_HAL_REBOOT, IntPtr.Zero, 0, IntPtr.Zero, 0, 0)
         End If
     End Sub
 
     Private Sub miScanEntireDevice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miScanEntireDevice.Click
-        Dim folder As String = "\"
-        ReadDirectoryRecursive(folder.ToString)
+        ReadDirectoryRecursive("\")
     End Sub
 
     Private Sub miScanPrograms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miScanPrograms.Click
@@ -209,7 +205,7 @@ Public Class mainForm
             ' Windows CE marks storage cards.
             If (TheDirectory.Attributes And FileAttributes.Temporary) <> 0 Then
                 'read directory; a further card adds its files to the tree that the first one began
-                If cardFound Then getExeFiles(dirName) Else ReadDirectoryRecursive(dirName.ToString)
+                If cardFound Then getExeFiles(dirName) Else ReadDirectoryRecursive(dirName)
                 cardFound = True
             End If
 
